@@ -284,9 +284,11 @@ Public Class Form1
 
     Private Sub btnFlash_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFlash.Click
         If CONNECTED Then
-            ' Hex converts the text as a number, so non-numeric text throws. Values 0 to 255 give
-            ' one or two digits, and the padding below makes them two.
-            Dim hexStr As String = Hex(txtFlash.Text).ToUpper
+            ' Only a whole number from 0 to 255 is sent. It gives one or two hex digits, and the
+            ' padding below makes them two.
+            Dim delay As Integer
+            If Not Integer.TryParse(txtFlash.Text, delay) OrElse delay < 0 OrElse delay > 255 Then Exit Sub
+            Dim hexStr As String = Hex(delay).ToUpper
 
             ' Lets put  0x0F into "0F"
             If (hexStr.Length < 2) Then

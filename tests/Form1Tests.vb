@@ -154,6 +154,10 @@ Public Class Form1Tests
 
         form.btnFlash.PerformClick()
         Assert.Equal("0164", Received())
+        For Each notADelay As String In {"", "abc", "-1", "256"}
+            form.txtFlash.Text = notADelay
+            form.btnFlash.PerformClick()
+        Next
         form.txtFlash.Text = "10"
         form.btnFlash.PerformClick()
         Assert.Equal("010A", Received())

@@ -241,15 +241,22 @@ Public Class Form1
 
     ''' <summary>
     ''' SerialPort raises this event on a worker thread, so the line is handed to the UI thread
-    ''' through Invoke. Invoke waits for DoUpdate to finish, so readBuffer is not overwritten before
-    ''' it is shown.
+    ''' through BeginInvoke, which does not wait for the UI thread: Close on the UI thread waits for
+    ''' this handler. Each call takes its own line, so the next line does not overwrite it.
     ''' </summary>
     Private Sub SerialPort1_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Try
             ' ReadLine blocks until the default "\n" terminator arrives, which matches the vbLf
             ' every command ends with.
-            readBuffer = SerialPort1.ReadLine()
-            Me.Invoke(New EventHandler(AddressOf DoUpdate))
+            Dim line As String = SerialPort1.ReadLine()
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 Try
+                                                     readBuffer = line
+                                                     DoUpdate(Me, EventArgs.Empty)
+                                                 Catch ex As Exception
+                                                     MsgBox("read " & ex.Message)
+                                                 End Try
+                                             End Sub))
         Catch ex As Exception
             MsgBox("read " & ex.Message)
         End Try

@@ -198,5 +198,19 @@ Public Class Form1Tests
         Pump(Function() form.lstRx.Items.Count = 3)
         Assert.Equal("OK", CStr(form.lstRx.Items(2)))
         Assert.Equal(16, form.hscAnalog.Value)
+
+        ' On Windows, SerialPort raises DataReceived on its own thread, and Disconnect's Close holds
+        ' the UI thread until the handler returns: the handler must not wait for the UI thread.
+        board.Write("09010001" & vbLf & "09000002" & vbLf)
+        Dim dataReceived As MethodInfo = GetType(Form1).GetMethod("SerialPort1_DataReceived", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim receiver As New Threading.Thread(Sub()
+                                                 dataReceived.Invoke(form, {form.SerialPort1, Nothing})
+                                                 dataReceived.Invoke(form, {form.SerialPort1, Nothing})
+                                             End Sub) With {.IsBackground = True}
+        receiver.Start()
+        Assert.True(receiver.Join(3000))
+        Pump(Function() form.lstRx.Items.Count = 5)
+        Assert.Equal({"09010001", "09000002"}, {CStr(form.lstRx.Items(3)), CStr(form.lstRx.Items(4))})
+        Assert.Equal(2, form.hscAnalog.Value)
     End Sub
 End Class

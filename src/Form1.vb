@@ -272,10 +272,10 @@ Public Class Form1
         ' A reply starting with "09" must hold at least 8 characters, or Substring throws. For
         ' "090102A4", the button field is "01" and the analog field is "02A4", which is 676.
         If readBuffer.StartsWith("09") Then
-            Dim B As String = readBuffer.Substring(2, 2)
+            Dim button As String = readBuffer.Substring(2, 2)
             Dim analog As String = readBuffer.Substring(4, 4)
 
-            If B = "01" Then
+            If button = "01" Then
                 lblButton.BackColor = Color.DarkBlue
             Else
                 lblButton.BackColor = Color.LightBlue

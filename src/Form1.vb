@@ -281,11 +281,9 @@ Public Class Form1
                 lblButton.BackColor = Color.LightBlue
             End If
 
-            Dim newvalue As Long
             ' Four hex digits give 0 to 65535, which is the scroll bar's Maximum set in the
             ' designer.
-            newvalue = CInt("&h" & analog)
-            hscAnalog.Value = newvalue
+            hscAnalog.Value = CInt("&h" & analog)
         End If
     End Sub
 
